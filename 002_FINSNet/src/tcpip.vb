@@ -541,7 +541,7 @@ Public Class tcpip
     ''' Wired to the "conect old" button despite the handler name.
     ''' </summary>
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connect.Click
-        clientConnect("192.168.0.113", 502)
+        clientConnect(If(ConfigurationManager.AppSettings("tcpipAddress"), "192.168.0.113"), 502)
     End Sub
 
     Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click, button4.Click
@@ -574,7 +574,7 @@ Public Class tcpip
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' Connects the existing tcpClientA without creating a new client or setting
         ' networkStreamA; only clientConnect sets the stream.
-        tcpClientA.Connect("192.168.0.113", 502)
+        tcpClientA.Connect(If(ConfigurationManager.AppSettings("tcpipAddress"), "192.168.0.113"), 502)
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         k = k + 1
