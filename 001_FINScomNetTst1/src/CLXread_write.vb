@@ -8,7 +8,7 @@ Public Class CLXread_write
 
 
     Private Sub SimpleCLXSyncReadWrite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
-        If ConfigurationManager.AppSettings("IPaddress") IsNot Nothing Then FinScom1.IPaddress = ConfigurationManager.AppSettings("IPaddress")
+        FinScom1.IPaddress = If(ConfigurationManager.AppSettings("IPaddress"), FinScom1.IPaddress)
     End Sub
 
     Private Sub ReadPLC()
