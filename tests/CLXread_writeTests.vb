@@ -1,5 +1,3 @@
-Imports FINSNet
-
 ''' <summary>
 ''' The program's window against the stand-in controller, as a user works it.
 ''' </summary>

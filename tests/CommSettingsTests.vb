@@ -1,6 +1,3 @@
-Imports System.Drawing.Design
-Imports System.IO.Ports
-
 Public Class CommSettingsTests
     ''' <summary>
     ''' The property grid's "..." beside CommSettings, with the dialog answered by a timer.
