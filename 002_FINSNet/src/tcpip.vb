@@ -9,6 +9,10 @@ Public Class tcpip
     Dim networkStreamA As NetworkStream
     Dim tcpClientB As New System.Net.Sockets.TcpClient()
     Dim networkStreamB As NetworkStream
+    ''' <summary>
+    ''' The reads last posted on each stream, so that a call finds the one still waiting.
+    ''' </summary>
+    Dim readA, readB As IAsyncResult
     Dim acount As Integer = 0
     ''' <summary>
     ''' Upper bound 19024 gives 19025 bytes. This one buffer receives both the A and the B async
@@ -104,7 +108,9 @@ Public Class tcpip
 
     Public Sub clientConnect(ByVal ipAddress As String, ByVal port As Integer)
         Try
-            ' A TcpClient cannot be reconnected after Close, so each connect builds a new one.
+            ' A TcpClient cannot be reconnected after Close, so each connect closes the one before and
+            ' builds a new one.
+            tcpClientA.Close()
             tcpClientA = New System.Net.Sockets.TcpClient()
             tcpClientA.Connect(ipAddress, port)
             networkStreamA = tcpClientA.GetStream()
@@ -138,7 +144,7 @@ Public Class tcpip
         Dim delayTime As TimeSpan
         Dim delayMilliSec As Double
         Dim maxChar1 As Int16
-        maxChar1 = UBound(buffera)
+        maxChar1 = buffera.Length
         Array.Clear(buffera, 0, maxChar1)
         tcpReadResponseEnd = False
         delay_done = False
@@ -168,9 +174,9 @@ Public Class tcpip
             ' quan is set only when data arrived; with nothing waiting after the window, the
             ' caller's quan is left unchanged and "" is returned.
             quan = quanItems
-            ' Same register layout as in clientReadSync; byts must hold at least quanItems bytes
-            ' and reach index 10. Example: 9 = 0 and 10 = 7 give "7".
-            readString = (byts(9) * 256) + byts(10)
+            ' Same register layout as in clientReadSync; byts must hold at least quanItems bytes.
+            ' Example: 9 = 0 and 10 = 7 give "7". A reply too short to hold them gives "".
+            If quanItems > 10 Then readString = (byts(9) * 256) + byts(10)
         End If
         Return readString
     End Function
@@ -187,7 +193,7 @@ Public Class tcpip
         pubreadWaitTime = readWaitTime
         pubReadMaxChar = ReadMaxChar
         quanItems = tcpClientA.Available
-        maxChar1 = UBound(buffera)
+        maxChar1 = buffera.Length
         Array.Clear(buffera, 0, maxChar1)
         tcpReadResponseEnd = False
         delay_done = False
@@ -235,7 +241,7 @@ Public Class tcpip
         Dim quanItems As Integer = tcpClientA.Available
         Dim mchar As Int16
         Dim maxChar1 As Int16
-        maxChar1 = UBound(buffera)
+        maxChar1 = buffera.Length
         Array.Clear(buffera, 0, maxChar1)
         tcpReadResponseEnd = False
         delay_done = False
@@ -244,7 +250,9 @@ Public Class tcpip
         If mchar > 0 Then
             sbTcpResonse.Remove(0, mchar)
         End If
-        networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
+        ' A read that an earlier call left waiting takes this call's reply; a second read beside it
+        ' would take part of it into the same buffer.
+        If readA Is Nothing OrElse readA.IsCompleted Then readA = networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
         Dim bytString As String = Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timer = New System.Threading.Timer(AddressOf DelayTimer1, delay_state, 10, 100)
@@ -257,6 +265,7 @@ Public Class tcpip
         Loop Until delayCounts > 2 Or delay_done = True Or tcpReadResponseEnd = True
         ' Without this, the old timer keeps ticking alongside the one created by the next call.
         delay_timer.Change(Timeout.Infinite, Timeout.Infinite)
+        delay_timer.Dispose()
         Dim readString As String = sbTcpResonse.ToString
         TextBox1.Text = readString
         Return readString
@@ -275,7 +284,8 @@ Public Class tcpip
 
     ''' <summary>
     ''' Runs on an I/O thread. Each call appends its chunk and posts the next read until the text
-    ''' ends in CR (13), exceeds pubReadMaxChar, the stream closes, or 100 chunks have been read.
+    ''' ends in CR (13), exceeds pubReadMaxChar, the stream closes, 100 chunks have been read, or
+    ''' clientRead has stopped waiting.
     ''' </summary>
     Sub networkacallback(ByVal ar As IAsyncResult)
         acount = acount + 1
@@ -284,7 +294,11 @@ Public Class tcpip
         Dim networkStreamA As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
         ' Read the remote device.
         Dim readCount As Integer
-        readCount = networkStreamA.EndRead(ar)
+        ' A stream closed while the read waited ends it as a closed connection does.
+        Try
+            readCount = networkStreamA.EndRead(ar)
+        Catch ex As Exception
+        End Try
         If readCount > 0 Then
             sbTcpResonse.Append(Encoding.ASCII.GetString(buffera, 0, readCount))
             ' Exceeding the limit ends the read without posting another BeginRead and keeps what
@@ -299,13 +313,15 @@ Public Class tcpip
                 ' Only the last character is checked, so a CR inside a chunk that is followed by
                 ' more data does not end the read.
                 If Asc(sbTcpResonse(sbTcpResonse.Length - 1)) <> 13 Then
-                    Me.networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
                     If acount > 100 Then
                         buffera = System.Text.Encoding.ASCII.GetBytes("NO READ")
                         networkamanualresetevent.Set()
                         acount = 0
                         Exit Sub
                     End If
+                    ' The same test as clientRead's wait: once it is over, a late part of a reply
+                    ' posts no read to take the next call's reply.
+                    If delayCounts <= 2 And Not delay_done Then readA = Me.networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
                 Else
                     networkamanualresetevent.Set()
                     acount = 0
@@ -394,7 +410,7 @@ Public Class tcpip
             SendBytes(11) = 1
             networkStreamA.Write(SendBytes, 0, 12)
             Dim bytes() As Byte = Encoding.ASCII.GetBytes(sendtxt)
-            networkStreamA.Write(SendBytes, 0, bytes.Length)
+            networkStreamA.Write(bytes, 0, bytes.Length)
         Else
             If networkStreamA.CanRead = False Then
                 MsgBox("cannot not write data to this stream")
@@ -416,7 +432,7 @@ Public Class tcpip
         quanItems = tcpClientB.Available
         networkStreamB.ReadTimeout = 5000
         Dim maxChar1 As Int16
-        maxChar1 = UBound(buffera)
+        maxChar1 = buffera.Length
         Array.Clear(buffera, 0, maxChar1)
         tcpReadResponseEnd = False
         delay_done = False
@@ -429,9 +445,7 @@ Public Class tcpip
         ' No waiting: returns "" if nothing is buffered at the moment of the call.
         If quanItems > 0 Then
             networkStreamB.Read(bytes, 0, quanItems)
-            ' Decodes the whole array, not just the bytes read, so the text carries trailing NUL
-            ' characters.
-            readString = System.Text.Encoding.ASCII.GetString(bytes)
+            readString = System.Text.Encoding.ASCII.GetString(bytes, 0, quanItems)
         End If
         Return readString
     End Function
@@ -442,7 +456,7 @@ Public Class tcpip
         Dim quanItems As Integer = tcpClientB.Available
         Dim mchar As Int16
         Dim maxChar1 As Int16
-        maxChar1 = UBound(buffera)
+        maxChar1 = buffera.Length
         Array.Clear(buffera, 0, maxChar1)
         tcpReadResponseEnd = False
         delay_done = False
@@ -451,7 +465,7 @@ Public Class tcpip
         If mchar > 0 Then
             sbTcpResonse.Remove(0, mchar)
         End If
-        networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
+        If readB Is Nothing OrElse readB.IsCompleted Then readB = networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
         Dim bytString As String = Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timerB = New System.Threading.Timer(AddressOf DelayTimer1B, delay_state, 10, 100)
@@ -460,6 +474,7 @@ Public Class tcpip
             Application.DoEvents()
         Loop Until delayCounts > 2 Or delay_done = True Or tcpReadResponseEnd = True
         delay_timerB.Change(Timeout.Infinite, Timeout.Infinite)
+        delay_timerB.Dispose()
         Dim readString As String = sbTcpResonse.ToString
         TextBox1.Text = readString
         Return readString
@@ -493,13 +508,13 @@ Public Class tcpip
                 ' lone CR or a CR LF pair does not end the read.
                 If Not (Asc(sbTcpResonse(sbTcpResonse.Length - 2)) = 10 And Asc(sbTcpResonse(sbTcpResonse.Length - 1)) = 13) Then
                     networkStreamB.ReadTimeout = 5000
-                    Me.networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
                     If acount > 100 Then
                         buffera = System.Text.Encoding.ASCII.GetBytes("NO READ")
                         networkbmanualresetevent.Set()
                         acount = 0
                         Exit Sub
                     End If
+                    If delayCounts <= 2 And Not delay_done Then readB = Me.networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
                 Else
                     networkbmanualresetevent.Set()
                     acount = 0
