@@ -18,6 +18,10 @@ Public Class ModbusClientForm
     Dim networkStreamA As NetworkStream
     Dim tcpClientB As New UdpClient
     Dim networkStreamB As NetworkStream
+    ''' <summary>
+    ''' The reads last posted on each stream, so that a call finds the one still waiting.
+    ''' </summary>
+    Dim readA, readB As IAsyncResult
     Dim acount As Integer = 0
     ''' <summary>
     ''' Shared receive buffer of 19025 bytes, used by every read path on this form.
@@ -117,6 +121,7 @@ Public Class ModbusClientForm
 
     Sub clientConnect(ByVal ipAddress As String, ByVal port As Integer)
         Try
+            If udpClient IsNot Nothing Then udpClient.Close()
             udpClient = New UdpClient
             ' For UDP, Connect only sets the default remote endpoint and does no handshake.
             ' Reaching the device is not checked here.
@@ -153,7 +158,7 @@ Public Class ModbusClientForm
         clientAreadquanity = udpClient.Available
 
         Dim buffersize As Short
-        buffersize = UBound(buffera)
+        buffersize = buffera.Length
         ' Clears earlier reply bytes before waiting for new data.
         Array.Clear(buffera, 0, buffersize)
 
@@ -189,8 +194,9 @@ Public Class ModbusClientForm
             quan = clientAreadquanity
 
             ' Bytes 9 and 10 of the reply are combined high byte first into one 16-bit value, then
-            ' returned as text. For example, 0x01 and 0x2C give 1 * 256 + 44 = 300.
-            strReadResponse = byts(9) * 256 + byts(10)
+            ' returned as text. For example, 0x01 and 0x2C give 1 * 256 + 44 = 300. A reply too
+            ' short to hold them gives "".
+            If clientAreadquanity > 10 Then strReadResponse = byts(9) * 256 + byts(10)
         End If
 
         Return strReadResponse
@@ -215,7 +221,7 @@ Public Class ModbusClientForm
         clientAreadquanity = udpClient.Available
 
         Dim buffersize As Short
-        buffersize = UBound(buffera)
+        buffersize = buffera.Length
         Array.Clear(buffera, 0, buffersize)
 
         tcpReadResponseEnd = False
@@ -259,7 +265,7 @@ Public Class ModbusClientForm
         Dim buffersize As Short
         Dim strReadResponse As String
         Dim strTmpReadResponse As String
-        buffersize = UBound(buffera)
+        buffersize = buffera.Length
         Array.Clear(buffera, 0, buffersize)
         tcpReadResponseEnd = False
         delay_done = False
@@ -273,7 +279,9 @@ Public Class ModbusClientForm
 
         ' The read completes on another thread. networkacallback gathers the data while the loop
         ' below waits.
-        networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
+        ' A read that an earlier call left waiting takes this call's reply; a second read beside it
+        ' would take part of it into the same buffer.
+        If readA Is Nothing OrElse readA.IsCompleted Then readA = networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
         strTmpReadResponse = System.Text.Encoding.ASCII.GetString(buffera)
         delay_done = False
         ' The first tick comes after 10 ms, then one every 100 ms.
@@ -290,6 +298,7 @@ Public Class ModbusClientForm
         ' has returned.
         delay_timer.Change(Threading.Timeout.Infinite, _
                                 Threading.Timeout.Infinite)
+        delay_timer.Dispose()
         strReadResponse = sbTcpResonse.ToString
         TextBox1.Text = strReadResponse
 
@@ -333,15 +342,16 @@ Public Class ModbusClientForm
             Else
                 If sbTcpResonse.Length > 0 Then
                     ' A carriage return (13) as the last character ends the read. Anything else
-                    ' queues another read into the same buffer.
+                    ' queues another read into the same buffer while clientRead still waits.
                     If Asc(sbTcpResonse(sbTcpResonse.Length - 1)) <> 13 Then
-                        networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, readStream)
                         ' After more than 100 callbacks without a terminator, the buffer is
-                        ' replaced with "NO READ" and waiters are signalled.
+                        ' replaced with "NO READ", waiters are signalled and no read is queued.
                         If acount > 100 Then
                             buffera = System.Text.Encoding.ASCII.GetBytes("NO READ")
                             networkamanualresetevent.Set()
                             acount = 0
+                        ElseIf delayCounts <= 2 And Not delay_done Then
+                            readA = networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, readStream)
                         End If
                     Else
                         networkamanualresetevent.Set()
@@ -438,7 +448,7 @@ Public Class ModbusClientForm
             networkStreamA.Write(SendBytes, 0, 12)
             Dim bytes As [Byte]()
             bytes = System.Text.Encoding.ASCII.GetBytes(sendtxt)
-            networkStreamA.Write(SendBytes, 0, bytes.Length)
+            networkStreamA.Write(bytes, 0, bytes.Length)
         Else
             If Not networkStreamA.CanRead Then
                 MsgBox("cannot not write data to this stream", MsgBoxStyle.OkOnly)
@@ -470,7 +480,7 @@ Public Class ModbusClientForm
         clientAreadquanity = tcpClientB.Available
         networkStreamB.ReadTimeout = 5000
         Dim buffersize As Short
-        buffersize = UBound(buffera)
+        buffersize = buffera.Length
         Array.Clear(buffera, 0, buffersize)
 
         tcpReadResponseEnd = False
@@ -502,7 +512,7 @@ Public Class ModbusClientForm
         Dim buffersize As Short
         Dim strReadResponse As String
         Dim strTmpReadResponse As String
-        buffersize = UBound(buffera)
+        buffersize = buffera.Length
         Array.Clear(buffera, 0, buffersize)
         tcpReadResponseEnd = False
         delay_done = False
@@ -515,7 +525,7 @@ Public Class ModbusClientForm
 
 
         ' Same flow as clientRead, but on networkStreamB with networkbcallback and delay_timerB.
-        networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
+        If readB Is Nothing OrElse readB.IsCompleted Then readB = networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
         strTmpReadResponse = System.Text.Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timerB = New System.Threading.Timer(AddressOf Me.DelayTimer1B, delay_state, _
@@ -529,6 +539,7 @@ Public Class ModbusClientForm
 
         delay_timerB.Change(Threading.Timeout.Infinite, _
                                 Threading.Timeout.Infinite)
+        delay_timerB.Dispose()
         strReadResponse = sbTcpResonse.ToString
         TextBox1.Text = strReadResponse
 
@@ -566,11 +577,12 @@ Public Class ModbusClientForm
                     ' the last two characters. That is the reverse of the usual CR LF order.
                     If Not (Asc(sbTcpResonse(sbTcpResonse.Length - 2)) = 10 And Asc(sbTcpResonse(sbTcpResonse.Length - 1)) = 13) Then
                         readStream.ReadTimeout = 5000
-                        networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, readStream)
                         If acount > 100 Then
                             buffera = System.Text.Encoding.ASCII.GetBytes("NO READ")
                             networkbmanualresetevent.Set()
                             acount = 0
+                        ElseIf delayCounts <= 2 And Not delay_done Then
+                            readB = networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, readStream)
                         End If
                     Else
                         networkbmanualresetevent.Set()
@@ -656,7 +668,7 @@ Public Class ModbusClientForm
         ' connection.
         tcpClientA.Connect("192.168.0.113", 502)
     End Sub
-    Dim l As Short
+    Dim l As Integer
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
         m = m + 1
 
