@@ -71,10 +71,10 @@ Module PLCComm
     ' array for the scan rate options
     Structure SSCAN
         Dim DeviceAddress As Short
-        Dim WRITE_Renamed As Short
+        Dim WRITE As Short
         Dim REGS As Object
         Dim REGE As Object
-        Dim RATE_Renamed As Short 'which is really the time, I think
+        Dim RATE As Short 'which is really the time, I think
         Dim quantity As Short
         Dim STRT_OFFSET As Integer
         Dim END_OFFSET As Integer
@@ -144,13 +144,12 @@ Module PLCComm
     Public Sub CAscToBinary(ByRef num() As Byte, ByRef quan As Short)
         '  converts hex ASCII variable of 4 bytes into 2 binary bytes, from the ASCII to binary
         Dim i, J As Short
-        Dim [char] As String
+        Dim hexPair As String
 
         ' Each pass reads num(J + 1), so the array must hold at least quan + 1 elements.
         For J = 1 To quan Step 2
-            [char] = Chr(num(J)) + Chr(num(J + 1))
-            Dim Msg3 As Byte = ValHex([char])
-            num(i) = Msg3
+            hexPair = Chr(num(J)) + Chr(num(J + 1))
+            num(i) = ValHex(hexPair)
             i += 1
         Next
     End Sub
@@ -213,7 +212,7 @@ Module PLCComm
         Loop
     End Sub
 
-    Public Function GetChar_Renamed(ByRef Channel As Object) As Object
+    Public Function GetChar(ByRef Channel As Object) As Object
 
         Dim [char] As Object
 
@@ -285,7 +284,7 @@ Module PLCComm
         Dim num_of_loops As Integer = 300000 ' try for 0.1 sec
         Dim msg As String
         Do
-            new_chars = GetChar_Renamed(port)
+            new_chars = GetChar(port)
             If (new_chars > 0 And new_chars <> vbCr And new_chars <> vbLf) Then
                 msg = msg & Chr(CInt(new_chars))
             Else
@@ -403,8 +402,8 @@ Module PLCComm
     Public Function ParseAdd(ByRef pstr As Object, ByRef ItemAdd As Integer, ByRef DeviceAdd As Short, ByRef Node1 As Short, ByRef Node2 As Short, ByRef node3 As Short, ByRef node4 As Short, ByRef node5 As Short) As Short
         On Error GoTo CleanUp_Exit
         Dim TestStr As String
-        Dim len_Renamed As Short
-        Dim priority As String
+        Dim textLength As Short
+        Dim digits As String
         Dim i As Short
         Dim ch As String
 
@@ -412,8 +411,8 @@ Module PLCComm
 
 
             TestStr = LTrim(pstr)
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
@@ -422,12 +421,12 @@ Module PLCComm
                 ' The character that ends a number is dropped along with the digits. If a space
                 ' comes before ";", the ";" stays at the front of the remainder, and the next
                 ' field fails with 0.
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            DeviceAdd = CShort(priority)
+            DeviceAdd = CShort(digits)
         Else
             ItemAdd = CInt(pstr)
             Return -1
@@ -437,96 +436,96 @@ Module PLCComm
         '''''''''''''''''''''''''''''''''''''''''''''''''''''''''''
         'find the nodes now
 
-        TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+        TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         ' Each node is read only while another ";" remains, so the last segment is always the item
         ' address. Example: "5;1;2;100" gives DeviceAdd 5, Node1 1, Node2 2 and ItemAdd 100. node3
         ' to node5 are left unchanged.
         If InStr(1, TestStr, ";") > 0 Then
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
                 i = i + 1
                 ch = Mid(TestStr, i, 1)
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            Node1 = CShort(priority)
-            TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+            Node1 = CShort(digits)
+            TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         End If
 
         If InStr(1, TestStr, ";") > 0 Then
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
                 i = i + 1
                 ch = Mid(TestStr, i, 1)
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            Node2 = CShort(priority)
-            TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+            Node2 = CShort(digits)
+            TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         End If
 
 
         If InStr(1, TestStr, ";") > 0 Then
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
                 i = i + 1
                 ch = Mid(TestStr, i, 1)
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            node3 = CShort(priority)
-            TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+            node3 = CShort(digits)
+            TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         End If
 
         If InStr(1, TestStr, ";") > 0 Then
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
                 i = i + 1
                 ch = Mid(TestStr, i, 1)
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            node4 = CShort(priority)
-            TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+            node4 = CShort(digits)
+            TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         End If
         If InStr(1, TestStr, ";") > 0 Then
 
 
-            len_Renamed = Len(TestStr)
-            priority = ""
+            textLength = Len(TestStr)
+            digits = ""
 
             i = 0
             Do
                 i = i + 1
                 ch = Mid(TestStr, i, 1)
-                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= len_Renamed) Then Exit Do
-                priority &= ch
+                If Not (IsNumeric(ch) And ch <> ";" And ch <> " " And i <= textLength) Then Exit Do
+                digits &= ch
             Loop
-            If Len(priority) < 1 Then Return 0
+            If Len(digits) < 1 Then Return 0
 
-            node5 = CShort(priority)
+            node5 = CShort(digits)
 
-            TestStr = LTrim(Right(LTrim(TestStr), len_Renamed - i))
+            TestStr = LTrim(Right(LTrim(TestStr), textLength - i))
         End If
 
 
@@ -659,7 +658,7 @@ Class SelectedEditor
             Return value
         End If
         Dim ReturnString As Object
-        Dim Curve() As String = Split(context.ToString, " ")
+        Dim contextWords() As String = Split(context.ToString, " ")
         Dim FinsIO As FINScom = CType((context.Instance), FINScom)
         Dim cs As New CommSettings
         cs.CommPort = FinsIO.CommPort
@@ -685,13 +684,13 @@ Class SelectedEditor
         FinsIO.CommStopBits = CInt(System.Enum.Parse(GetType(System.IO.Ports.StopBits), cs.StopBit))
         FinsIO.CommHandshaking = CInt(System.Enum.Parse(GetType(System.IO.Ports.Handshake), cs.FlowControl))
 
-        If Trim(Curve(1)) = "CommPort" Then
+        If Trim(contextWords(1)) = "CommPort" Then
             Return cs.CommPort
-        ElseIf Trim(Curve(1)) = "CommSettings" Then
+        ElseIf Trim(contextWords(1)) = "CommSettings" Then
             Return s
-        ElseIf Trim(Curve(1)) = "CommBaudRate" Then
+        ElseIf Trim(contextWords(1)) = "CommBaudRate" Then
             Return CInt(cs.BaudRate)
-        ElseIf Trim(Curve(1)) = "CommDataBits" Then
+        ElseIf Trim(contextWords(1)) = "CommDataBits" Then
             Return CInt(cs.Bits)
         Else
             Return ReturnString
