@@ -59,7 +59,7 @@ Public Class ModbusClientForm
     End Sub
 
 
-    Private Sub tcpip_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub ModbusClientForm_Load(ByVal sender As Object, ByVal e As System.EventArgs) Handles MyBase.Load
     End Sub
 
     Private Shared Function ConnectSocket(ByVal server As String, ByVal port As Integer) As Socket
@@ -625,13 +625,13 @@ Public Class ModbusClientForm
 
     End Sub
 
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connect.Click
+    Private Sub connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connect.Click
         ' Port 502 is the standard Modbus TCP port. This opens the UDP client used by
         ' clientSendData and the read methods.
         clientConnect("192.168.0.113", 502)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click, button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click
         clientClose()
 
     End Sub
@@ -643,7 +643,7 @@ Public Class ModbusClientForm
 
 
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim a As String
         Dim count As Integer
         Dim la1 As Short = 0

@@ -552,14 +552,11 @@ Public Class tcpip
 
     End Sub
 
-    ''' <summary>
-    ''' Wired to the "conect old" button despite the handler name.
-    ''' </summary>
-    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connect.Click
+    Private Sub connect_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles connect.Click
         clientConnect(If(ConfigurationManager.AppSettings("tcpipAddress"), "192.168.0.113"), 502)
     End Sub
 
-    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click, button4.Click
+    Private Sub Button4_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles button4.Click
         clientClose()
     End Sub
 
@@ -568,7 +565,7 @@ Public Class tcpip
         TextBox1.Text = response
     End Sub
 
-    Private Sub Button2_Click_1(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
+    Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim xcount As Integer
         Dim mcount As Int16 = 0
         ' clientRead has already returned, so response does not change inside the loop; the loop

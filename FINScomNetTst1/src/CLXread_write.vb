@@ -7,7 +7,7 @@ Public Class CLXread_write
     Dim readInProcess As Boolean = False
 
 
-    Private Sub SimpleCLXSyncReadWrite_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
+    Private Sub CLXread_write_Load(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles MyBase.Load
         FinScom1.IPaddress = If(ConfigurationManager.AppSettings("IPaddress"), FinScom1.IPaddress)
     End Sub
 
