@@ -13,10 +13,10 @@ Imports System.Text
 Public Class ModbusClientForm
 
     Inherits Form
-    Public tcpClientA As New UdpClient
+    Public udpClientA As New UdpClient
     Public udpClient As UdpClient
     Dim networkStreamA As NetworkStream
-    Dim tcpClientB As New UdpClient
+    Dim udpClientB As New UdpClient
     Dim networkStreamB As NetworkStream
     ''' <summary>
     ''' The reads last posted on each stream, so that a call finds the one still waiting.
@@ -394,15 +394,15 @@ Public Class ModbusClientForm
         Dim SendBytes(12) As Byte
         If networkStreamA.CanWrite And networkStreamA.CanRead Then
             'Do a simple write.
-            If l < 65000 Then
-                l += 1
+            If transactionId < 65000 Then
+                transactionId += 1
             Else
-                l = 1
+                transactionId = 1
             End If
-            ' The transaction counter is split high byte first. For example, l = 300 gives bytes 1
-            ' and 44. It runs from 1 to 65000 and then wraps back to 1.
-            SendBytes(0) = l >> 8
-            SendBytes(1) = l And &HFF
+            ' The transaction counter is split high byte first. For example, transactionId = 300 gives
+            ' bytes 1 and 44. It runs from 1 to 65000 and then wraps back to 1.
+            SendBytes(0) = transactionId >> 8
+            SendBytes(1) = transactionId And &HFF
             SendBytes(2) = 0
             SendBytes(3) = 0
             SendBytes(4) = 0
@@ -477,7 +477,7 @@ Public Class ModbusClientForm
         pubstrReadEndOfText = strReadEndOfText
         pubreadWaitTime = readWaitTime
         pubReadMaxChar = ReadMaxChar
-        clientAreadquanity = tcpClientB.Available
+        clientAreadquanity = udpClientB.Available
         networkStreamB.ReadTimeout = 5000
         Dim buffersize As Short
         buffersize = buffera.Length
@@ -506,7 +506,7 @@ Public Class ModbusClientForm
         pubstrReadEndOfText = strReadEndOfText
         pubreadWaitTime = readWaitTime
         pubReadMaxChar = ReadMaxChar
-        Dim clientAreadquanity As Integer = tcpClientB.Available
+        Dim clientAreadquanity As Integer = udpClientB.Available
 
 
         Dim buffersize As Short
@@ -664,15 +664,15 @@ Public Class ModbusClientForm
     End Sub
 
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
-        ' Connects tcpClientA, not udpClient, so the UDP send and read methods do not use this
+        ' Connects udpClientA, not udpClient, so the UDP send and read methods do not use this
         ' connection.
-        tcpClientA.Connect("192.168.0.113", 502)
+        udpClientA.Connect("192.168.0.113", 502)
     End Sub
-    Dim l As Integer
+    Dim transactionId As Integer
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        m = m + 1
+        clickCount = clickCount + 1
 
-        TextBox2.Text = m
+        TextBox2.Text = clickCount
     End Sub
-    Dim m As Integer
+    Dim clickCount As Integer
 End Class

@@ -291,12 +291,12 @@ Public Class tcpip
         acount = acount + 1
         Dim mchar As Int16 = 0
         ' Retrieve the socket from the state object.
-        Dim networkStreamA As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
+        Dim readStream As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
         ' Read the remote device.
         Dim readCount As Integer
         ' A stream closed while the read waited ends it as a closed connection does.
         Try
-            readCount = networkStreamA.EndRead(ar)
+            readCount = readStream.EndRead(ar)
         Catch ex As Exception
         End Try
         If readCount > 0 Then
@@ -321,7 +321,7 @@ Public Class tcpip
                     End If
                     ' The same test as clientRead's wait: once it is over, a late part of a reply
                     ' posts no read to take the next call's reply.
-                    If delayCounts <= 2 And Not delay_done Then readA = Me.networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
+                    If delayCounts <= 2 And Not delay_done Then readA = Me.networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, readStream)
                 Else
                     networkamanualresetevent.Set()
                     acount = 0
@@ -349,20 +349,20 @@ Public Class tcpip
             End If
         End If
     End Sub
-    Dim j As Integer
+    Dim transactionId As Integer
     Public Sub clientSend(ByVal sendtxt As String)
         Dim SendBytes(12) As Byte
         If networkStreamA.CanWrite = True And networkStreamA.CanRead = True Then
             ' send bytes
-            If j < 65000 Then
-                j = j + 1
+            If transactionId < 65000 Then
+                transactionId = transactionId + 1
             Else
-                j = 1
+                transactionId = 1
             End If
-            ' Transaction id, high byte first. Example: j = 300 gives 300 >> 8 = 1 and 300 And 255
-            ' = 44. j stays within 1..65000, so the high byte is at most 253.
-            SendBytes(0) = j >> 8
-            SendBytes(1) = j And &HFF
+            ' Transaction id, high byte first. Example: transactionId = 300 gives 300 >> 8 = 1 and
+            ' 300 And 255 = 44. transactionId stays within 1..65000, so the high byte is at most 253.
+            SendBytes(0) = transactionId >> 8
+            SendBytes(1) = transactionId And &HFF
 
             ' Rest of the Modbus TCP request: protocol id 0 (bytes 2-3), length 6 counting the
             ' unit id plus five PDU bytes (4-5), unit id 0 (6), function 3 read holding registers
@@ -492,10 +492,10 @@ Public Class tcpip
         acount = acount + 1
         Dim mchar As Int16 = 0
         ' Retrieve the socket from the state object.
-        Dim networkStreamB As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
+        Dim readStream As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
         ' Read the remote device.
         Dim readCount As Integer
-        readCount = networkStreamB.EndRead(ar)
+        readCount = readStream.EndRead(ar)
         If readCount > 0 Then
             sbTcpResonse.Append(Encoding.ASCII.GetString(buffera, 0, readCount))
             If sbTcpResonse.Length > pubReadMaxChar Then
@@ -507,14 +507,14 @@ Public Class tcpip
                 ' B replies end on LF followed by CR (10 then 13) as the last two characters; a
                 ' lone CR or a CR LF pair does not end the read.
                 If Not (Asc(sbTcpResonse(sbTcpResonse.Length - 2)) = 10 And Asc(sbTcpResonse(sbTcpResonse.Length - 1)) = 13) Then
-                    networkStreamB.ReadTimeout = 5000
+                    readStream.ReadTimeout = 5000
                     If acount > 100 Then
                         buffera = System.Text.Encoding.ASCII.GetBytes("NO READ")
                         networkbmanualresetevent.Set()
                         acount = 0
                         Exit Sub
                     End If
-                    If delayCounts <= 2 And Not delay_done Then readB = Me.networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
+                    If delayCounts <= 2 And Not delay_done Then readB = Me.networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, readStream)
                 Else
                     networkbmanualresetevent.Set()
                     acount = 0
@@ -582,15 +582,15 @@ Public Class tcpip
     Private Sub Button5_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button5.Click
         clientSend2("stuffa")
     End Sub
-    Dim k As Integer
+    Dim clickCount As Integer
     Private Sub Button6_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button6.Click
         ' Connects the existing tcpClientA without creating a new client or setting
         ' networkStreamA; only clientConnect sets the stream.
         tcpClientA.Connect(If(ConfigurationManager.AppSettings("tcpipAddress"), "192.168.0.113"), 502)
     End Sub
     Private Sub Button7_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button7.Click
-        k = k + 1
-        TextBox2.Text = CStr(k)
+        clickCount = clickCount + 1
+        TextBox2.Text = CStr(clickCount)
     End Sub
 
 End Class
