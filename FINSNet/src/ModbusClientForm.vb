@@ -153,14 +153,10 @@ Public Class ModbusClientForm
         Dim start As DateTime
         Dim elapsedTime As Double
         Dim strReadResponse As String = ""
-        Dim strTmpReadResponse As String
-        Dim ReadTimeout As Integer = 5000
         clientAreadquanity = udpClient.Available
 
-        Dim buffersize As Short
-        buffersize = buffera.Length
         ' Clears earlier reply bytes before waiting for new data.
-        Array.Clear(buffera, 0, buffersize)
+        Array.Clear(buffera, 0, buffera.Length)
 
         tcpReadResponseEnd = False
         delay_done = False
@@ -212,7 +208,6 @@ Public Class ModbusClientForm
         Dim elapsedTime As Double
         Dim strReadResponse As String = ""
         Dim clientAreadquanity As Integer
-        Dim strTmpReadResponse As String
         Dim ReadTimeout As Integer = 5000
         networkStreamA.ReadTimeout = ReadTimeout
         pubstrReadEndOfText = strReadEndOfText
@@ -220,9 +215,7 @@ Public Class ModbusClientForm
         pubReadMaxChar = ReadMaxChar
         clientAreadquanity = udpClient.Available
 
-        Dim buffersize As Short
-        buffersize = buffera.Length
-        Array.Clear(buffera, 0, buffersize)
+        Array.Clear(buffera, 0, buffera.Length)
 
         tcpReadResponseEnd = False
         delay_done = False
@@ -262,11 +255,8 @@ Public Class ModbusClientForm
         Dim clientAreadquanity As Integer = udpClient.Available
 
 
-        Dim buffersize As Short
         Dim strReadResponse As String
-        Dim strTmpReadResponse As String
-        buffersize = buffera.Length
-        Array.Clear(buffera, 0, buffersize)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -282,7 +272,6 @@ Public Class ModbusClientForm
         ' A read that an earlier call left waiting takes this call's reply; a second read beside it
         ' would take part of it into the same buffer.
         If readA Is Nothing OrElse readA.IsCompleted Then readA = networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
-        strTmpReadResponse = System.Text.Encoding.ASCII.GetString(buffera)
         delay_done = False
         ' The first tick comes after 10 ms, then one every 100 ms.
         delay_timer = New System.Threading.Timer(AddressOf Me.DelayTimer1, delay_state, _
@@ -472,16 +461,13 @@ Public Class ModbusClientForm
         Dim strReadResponse As String = ""
         Dim clientAreadquanity As Integer
 
-        Dim strTmpReadResponse As String
 
         pubstrReadEndOfText = strReadEndOfText
         pubreadWaitTime = readWaitTime
         pubReadMaxChar = ReadMaxChar
         clientAreadquanity = udpClientB.Available
         networkStreamB.ReadTimeout = 5000
-        Dim buffersize As Short
-        buffersize = buffera.Length
-        Array.Clear(buffera, 0, buffersize)
+        Array.Clear(buffera, 0, buffera.Length)
 
         tcpReadResponseEnd = False
         delay_done = False
@@ -509,11 +495,8 @@ Public Class ModbusClientForm
         Dim clientAreadquanity As Integer = udpClientB.Available
 
 
-        Dim buffersize As Short
         Dim strReadResponse As String
-        Dim strTmpReadResponse As String
-        buffersize = buffera.Length
-        Array.Clear(buffera, 0, buffersize)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -526,7 +509,6 @@ Public Class ModbusClientForm
 
         ' Same flow as clientRead, but on networkStreamB with networkbcallback and delay_timerB.
         If readB Is Nothing OrElse readB.IsCompleted Then readB = networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
-        strTmpReadResponse = System.Text.Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timerB = New System.Threading.Timer(AddressOf Me.DelayTimer1B, delay_state, _
                                 10, 100)
@@ -646,7 +628,6 @@ Public Class ModbusClientForm
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim a As String
         Dim count As Integer
-        Dim la1 As Short = 0
         a = clientRead(Chr(13), 500, 30)
         ' Pumps messages up to 1,000,001 times, stopping early once the reply is longer than 15
         ' characters.

@@ -143,9 +143,7 @@ Public Class tcpip
         Dim startDelay As DateTime
         Dim delayTime As TimeSpan
         Dim delayMilliSec As Double
-        Dim maxChar1 As Int16
-        maxChar1 = buffera.Length
-        Array.Clear(buffera, 0, maxChar1)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -187,14 +185,12 @@ Public Class tcpip
         Dim bytes() As Byte = Nothing
         Dim readString As String = ""
         Dim mchar As Int16
-        Dim maxChar1 As Int16
         networkStreamA.ReadTimeout = 5000
         pubstrReadEndOfText = strReadEndOfText
         pubreadWaitTime = readWaitTime
         pubReadMaxChar = ReadMaxChar
         quanItems = tcpClientA.Available
-        maxChar1 = buffera.Length
-        Array.Clear(buffera, 0, maxChar1)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -240,9 +236,7 @@ Public Class tcpip
         pubReadMaxChar = ReadMaxChar
         Dim quanItems As Integer = tcpClientA.Available
         Dim mchar As Int16
-        Dim maxChar1 As Int16
-        maxChar1 = buffera.Length
-        Array.Clear(buffera, 0, maxChar1)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -253,7 +247,6 @@ Public Class tcpip
         ' A read that an earlier call left waiting takes this call's reply; a second read beside it
         ' would take part of it into the same buffer.
         If readA Is Nothing OrElse readA.IsCompleted Then readA = networkStreamA.BeginRead(buffera, 0, buffera.Length, AddressOf networkacallback, networkStreamA)
-        Dim bytString As String = Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timer = New System.Threading.Timer(AddressOf DelayTimer1, delay_state, 10, 100)
         delayCounts = 0
@@ -289,7 +282,6 @@ Public Class tcpip
     ''' </summary>
     Sub networkacallback(ByVal ar As IAsyncResult)
         acount = acount + 1
-        Dim mchar As Int16 = 0
         ' Retrieve the socket from the state object.
         Dim readStream As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
         ' Read the remote device.
@@ -431,9 +423,7 @@ Public Class tcpip
         pubReadMaxChar = ReadMaxChar
         quanItems = tcpClientB.Available
         networkStreamB.ReadTimeout = 5000
-        Dim maxChar1 As Int16
-        maxChar1 = buffera.Length
-        Array.Clear(buffera, 0, maxChar1)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -455,9 +445,7 @@ Public Class tcpip
         pubReadMaxChar = ReadMaxChar
         Dim quanItems As Integer = tcpClientB.Available
         Dim mchar As Int16
-        Dim maxChar1 As Int16
-        maxChar1 = buffera.Length
-        Array.Clear(buffera, 0, maxChar1)
+        Array.Clear(buffera, 0, buffera.Length)
         tcpReadResponseEnd = False
         delay_done = False
         delayCounts = 0
@@ -466,7 +454,6 @@ Public Class tcpip
             sbTcpResonse.Remove(0, mchar)
         End If
         If readB Is Nothing OrElse readB.IsCompleted Then readB = networkStreamB.BeginRead(buffera, 0, buffera.Length, AddressOf networkbcallback, networkStreamB)
-        Dim bytString As String = Encoding.ASCII.GetString(buffera)
         delay_done = False
         delay_timerB = New System.Threading.Timer(AddressOf DelayTimer1B, delay_state, 10, 100)
         delayCounts = 0
@@ -490,7 +477,6 @@ Public Class tcpip
 
     Sub networkbcallback(ByVal ar As IAsyncResult)
         acount = acount + 1
-        Dim mchar As Int16 = 0
         ' Retrieve the socket from the state object.
         Dim readStream As Net.Sockets.NetworkStream = DirectCast(ar.AsyncState, Net.Sockets.NetworkStream)
         ' Read the remote device.
@@ -567,7 +553,6 @@ Public Class tcpip
 
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim xcount As Integer
-        Dim mcount As Int16 = 0
         ' clientRead has already returned, so response does not change inside the loop; the loop
         ' ends at once or runs all 1,000,001 passes while pumping messages.
         Dim response As String = clientRead(Chr(13), 500, 30)
