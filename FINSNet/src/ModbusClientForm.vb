@@ -619,7 +619,7 @@ Public Class ModbusClientForm
     End Sub
 
     Private Sub Button3_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button3.Click
-        Dim a As String = clientReadSync(Chr(13) & Chr(10), 500, 10)
+        Dim a As String = clientReadSync(vbCrLf, 500, 10)
         TextBox1.Text = a
     End Sub
 
@@ -628,7 +628,7 @@ Public Class ModbusClientForm
     Private Sub Button2_Click(ByVal sender As System.Object, ByVal e As System.EventArgs) Handles Button2.Click
         Dim a As String
         Dim count As Integer
-        a = clientRead(Chr(13), 500, 30)
+        a = clientRead(vbCr, 500, 30)
         ' Pumps messages up to 1,000,001 times, stopping early once the reply is longer than 15
         ' characters.
         For count = 0 To 1000000

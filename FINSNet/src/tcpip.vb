@@ -555,7 +555,7 @@ Public Class tcpip
         Dim xcount As Integer
         ' clientRead has already returned, so response does not change inside the loop; the loop
         ' ends at once or runs all 1,000,001 passes while pumping messages.
-        Dim response As String = clientRead(Chr(13), 500, 30)
+        Dim response As String = clientRead(vbCr, 500, 30)
         For xcount = 0 To 1000000
             If Len(response) > 15 Then
                 Exit Sub
